@@ -76,6 +76,7 @@ Module GenerujDokumenty
     ''' logs out even after a failure.
     ''' </summary>
     Public Sub Generuj_Dokumenty(ByVal Dokument As String)
+        GenerujDokumenty_BLAD = False
         Try
             LogowanieAutomatyczne()
             Select Case Dokument
