@@ -9,7 +9,7 @@ export PGHOST=127.0.0.1 PGPORT=${PGPORT:-55432} PGUSER=postgres PGDATA=${PGDATA:
 if ! pg_isready -q; then
   BIN=$(ls -d /usr/lib/postgresql/*/bin | tail -n 1)
   mkdir -p "$PGDATA" && chown postgres "$PGDATA"
-  runuser -u postgres -- "$BIN/initdb" -D "$PGDATA" -A trust -U postgres > /dev/null
+  runuser -u postgres -- "$BIN/initdb" -D "$PGDATA" -A trust -U postgres --no-locale -E UTF8 > /dev/null
   runuser -u postgres -- "$BIN/pg_ctl" -D "$PGDATA" -l "$PGDATA/log" -w \
     -o "-p $PGPORT -k $PGDATA -c listen_addresses=127.0.0.1" start > /dev/null
 fi
