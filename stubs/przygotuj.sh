@@ -18,11 +18,12 @@ psql -q -d CDN_Firma -f cdn.sql
 mkdir -p "$PGDATA/Optima"
 csharp -r:../src/bin/Debug/net48/JK_Bibliotekax_4.dll -e "
   var k = JK_Bibliotekax_4.JK_Rejestry.Klucz_Rejestru;
+  var haslo = JK_Bibliotekax_4.Module_JK_Funkcje.JK_Kr(\"\", true, \"\");
   Microsoft.Win32.Registry.SetValue(k, \"Serwer\", \"$PGHOST\");
   Microsoft.Win32.Registry.SetValue(k, \"Serwer_Port\", \"$PGPORT\");
   Microsoft.Win32.Registry.SetValue(k, \"Serwer_Baza\", \"CDN_Firma\");
   Microsoft.Win32.Registry.SetValue(k, \"Serwer_Uzytkownik\", \"$PGUSER\");
-  Microsoft.Win32.Registry.SetValue(k, \"Serwer_Haslo\", JK_Bibliotekax_4.Module_JK_Funkcje.JK_Kr(\"\", true, \"\"));
+  Microsoft.Win32.Registry.SetValue(k, \"Serwer_Haslo\", haslo);
   Microsoft.Win32.Registry.SetValue(k, \"Nakladka_Operator\", \"ADMIN\");
-  Microsoft.Win32.Registry.SetValue(k, \"Nakladka_Haslo\", JK_Bibliotekax_4.Module_JK_Funkcje.JK_Kr(\"\", true, \"\"));
+  Microsoft.Win32.Registry.SetValue(k, \"Nakladka_Haslo\", haslo);
   Microsoft.Win32.Registry.SetValue(k, \"Sciezka_Optima\", \"$PGDATA/Optima\");"
