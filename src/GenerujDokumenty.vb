@@ -30,7 +30,8 @@ Module GenerujDokumenty
     Public Sub Wylogowanie()
         Module_Form_Status.Form_Status_Dodaj_Opis("Wylogowanie z Opt!my...", False)
         Login = Nothing
-        Application.UnlockApp()
+        ' Nothing when the login failed before the application object was made.
+        If Not IsNothing(Application) Then Application.UnlockApp()
         Application = Nothing
         Module_Form_Status.Form_Status_Dodaj_Opis("Wylogowano z Opt!my.", False)
     End Sub

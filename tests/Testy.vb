@@ -214,6 +214,8 @@ Public Class Testy
                     Assert.True(Status.Visible And Status.Button_Zamknij.Enabled)
                     Status.Button_Zamknij.PerformClick()
                     Assert.False(Status.Visible)
+                    Z_Ustawieniem("Nakladka_Haslo", "x", Sub() F.Button_Zapisz.PerformClick())
+                    Assert.StartsWith("Błąd: ", Status.ListBox_Opis.Items(Status.ListBox_Opis.Items.Count - 3))
                 End Sub)
     End Sub
 
