@@ -51,15 +51,16 @@ Module Module_JK_Terminarz
                 D1 = row.Cells("Pozycje_Termin").Value
                 ' Starts the day after Pozycje_Termin, so a term already on the chosen weekday
                 ' moves a full week. ComboBox1 text must equal a culture-formatted day name, case
-                ' aside.
-                While True
+                ' aside; a text that names no day of the week leaves the row skipped.
+                row.Cells("Pozycje_OK").Value = -1
+                While D1 < row.Cells("Pozycje_Termin").Value.AddDays(7)
                     D1 = D1.AddDays(1)
                     If UCase(Format(D1, "dddd")) = UCase(Form_Terminarz.ComboBox1.Text) Then
                         row.Cells("Pozycje_Realizacja_New").Value = D1
+                        row.Cells("Pozycje_OK").Value = 1
                         Exit While
                     End If
                 End While
-                row.Cells("Pozycje_OK").Value = 1
             End If
             If Form_Terminarz.RadioButton_Na_Dzien_Miesiaca.Checked = True Then
                 D2 = row.Cells("Pozycje_Termin").Value
@@ -75,9 +76,10 @@ Module Module_JK_Terminarz
                 row.Cells("Pozycje_OK").Value = 1
             End If
             If Form_Terminarz.RadioButton_Wg_Harmonogramu.Checked = True Then
-                ' Stays -1, and so is skipped, when the client has neither schedule attribute.
+                ' Stays -1, and so is skipped, when the client has neither schedule attribute, or
+                ' only ones that name no day: a weekday outside 0-6, a day of the month outside 1-31.
                 row.Cells("Pozycje_OK").Value = -1
-                If Not IsNothing(row.Cells("Pozycje_Miesiac").Value) Then
+                If Not IsNothing(row.Cells("Pozycje_Miesiac").Value) AndAlso row.Cells("Pozycje_Miesiac").Value >= 1 AndAlso row.Cells("Pozycje_Miesiac").Value <= 31 Then
                     D3 = row.Cells("Pozycje_Termin").Value
                     While True
                         D3 = D3.AddDays(1)
@@ -89,7 +91,7 @@ Module Module_JK_Terminarz
                     row.Cells("Pozycje_OK").Value = 1
                 End If
                 ' When both attributes are set, the weekday result overwrites the monthly one.
-                If Not IsNothing(row.Cells("Pozycje_Tydzien").Value) Then
+                If Not IsNothing(row.Cells("Pozycje_Tydzien").Value) AndAlso row.Cells("Pozycje_Tydzien").Value >= 0 AndAlso row.Cells("Pozycje_Tydzien").Value <= 6 Then
                     D3 = row.Cells("Pozycje_Termin").Value
                     While True
                         D3 = D3.AddDays(1)
@@ -146,12 +148,12 @@ Module Module_JK_Terminarz
             From2 = "CDN.KntAtrybuty INNER JOIN CDN.PodmiotyView ON CDN.KntAtrybuty.KnA_PodmiotId = CDN.PodmiotyView.Pod_PodId AND CDN.KntAtrybuty.KnA_PodmiotTyp = CDN.PodmiotyView.Pod_PodmiotTyp INNER JOIN CDN.DefAtrybuty ON CDN.KntAtrybuty.KnA_DeAId = CDN.DefAtrybuty.DeA_DeAId"
             Where2 = "(CDN.PodmiotyView.Pod_Kod = '" & Replace(row.Cells("Pozycje_Podmiot").Value & "", "'", "''") & "') AND (CDN.DefAtrybuty.DeA_Kod = 'PLATNOSC_TYDZIEN' OR CDN.DefAtrybuty.DeA_Kod = 'PLATNOSC_MIESIAC')"
             Tab2 = Module_JK_Tabele.Tabela_Select(Select2, From2, Where2, "", False, 0)
-            ' Only the first attribute row is read, so a client with both attributes gets one of
-            ' them. CInt fails on text that is not a number.
-            If Tab2.Rows.Count > 0 Then
-                If Tab2.Rows(0)("DeA_Kod") = "PLATNOSC_TYDZIEN" Then row.Cells("Pozycje_Tydzien").Value = CInt(Tab2.Rows(0)("KnA_WartoscTxt"))
-                If Tab2.Rows(0)("DeA_Kod") = "PLATNOSC_MIESIAC" Then row.Cells("Pozycje_Miesiac").Value = CInt(Tab2.Rows(0)("KnA_WartoscTxt"))
-            End If
+            ' Every attribute row is read, so a client with both attributes gets both. CInt fails
+            ' on text that is not a number.
+            For Each Atrybut As DataRow In Tab2.Rows
+                If Atrybut("DeA_Kod") = "PLATNOSC_TYDZIEN" Then row.Cells("Pozycje_Tydzien").Value = CInt(Atrybut("KnA_WartoscTxt"))
+                If Atrybut("DeA_Kod") = "PLATNOSC_MIESIAC" Then row.Cells("Pozycje_Miesiac").Value = CInt(Atrybut("KnA_WartoscTxt"))
+            Next
         Next
 
         Koloruj_Cele()

@@ -29,8 +29,8 @@ Public Class Testy
     Public Sub New()
         Sql("DELETE FROM cdn.RptZaznaczenia2 WHERE RpZ2_GIDNumer >= 100; DELETE FROM cdn.BnkZdarzenia WHERE BZd_BZdID >= 100;
              DELETE FROM cdn.PodmiotyView WHERE Pod_PodId >= 100; DELETE FROM cdn.KntAtrybuty WHERE KnA_PodmiotId >= 100;
-             INSERT INTO cdn.PodmiotyView VALUES (101, 1, 'TYDZ', 'Środa'), (102, 1, 'MIES', 'Dwudziesty'), (103, 1, 'BRAK', 'Bez atrybutu');
-             INSERT INTO cdn.KntAtrybuty VALUES (101, 1, 1, '3'), (102, 1, 2, '20');
+             INSERT INTO cdn.PodmiotyView VALUES (101, 1, 'TYDZ', 'Środa'), (102, 1, 'MIES', 'Dwudziesty'), (103, 1, 'BRAK', 'Bez atrybutu'), (104, 1, 'ZLE', 'Złe atrybuty');
+             INSERT INTO cdn.KntAtrybuty VALUES (101, 1, 1, '3'), (102, 1, 2, '20'), (104, 1, 1, '7'), (104, 1, 2, '32');
              INSERT INTO cdn.BnkZdarzenia VALUES
                (101, 1, 101, 1, 2, 0, 1, 100.00, 0, 'FS/101', '', '2026-12-01', '2026-12-01'),
                (102, 1, 102, 1, 2, 1, -1, 200.00, 50.00, 'FZ/102', '', '2026-12-05', '2026-12-05'),
@@ -38,8 +38,10 @@ Public Class Testy
                (104, 1, 101, 1, 2, 2, 1, 400.00, 0, 'FS/104', '', '2026-12-01', '2026-12-01'),
                (105, 1, 101, 1, 2, 0, 1, 500.00, 500.00, 'FS/105', '', '2026-12-01', '2026-12-01'),
                (106, 1, 101, 1, 1, 0, 1, 600.00, 0, 'FS/106', '', '2026-12-01', '2026-12-01'),
-               (107, 1, 101, 1, 2, 0, 1, 700.00, 0, 'FS/107', '', '2026-12-01', '2026-12-01');
+               (107, 1, 101, 1, 2, 0, 1, 700.00, 0, 'FS/107', '', '2026-12-01', '2026-12-01'),
+               (109, 1, 104, 1, 2, 0, 1, 900.00, 0, 'FS/109', '', '2026-12-01', '2026-12-01');
              INSERT INTO cdn.RptZaznaczenia2 SELECT @GUID, generate_series(101, 106);
+             INSERT INTO cdn.RptZaznaczenia2 VALUES (@GUID, 109);
              INSERT INTO cdn.RptZaznaczenia2 VALUES ('ab''c', 107);")
     End Sub
 
@@ -124,7 +126,7 @@ Public Class Testy
     <Fact>
     Public Sub Lista_Ma_Zaznaczone_Niezaplacone_Przelewy_Z_Atrybutami()
         Uruchom(Sub(F)
-                    Assert.Equal({101, 102, 103}, Lista(F))
+                    Assert.Equal({101, 102, 103, 109}, Lista(F))
                     Dim R As DataGridViewRow = Wiersz(F, 101)
                     Assert.Equal({"FS/101", "BANK", "TYDZ", "Środa"}, {R.Cells("Pozycje_Nr_Dok").Value, R.Cells("Pozycje_Rejestr").Value, R.Cells("Pozycje_Podmiot").Value, R.Cells("Pozycje_Nazwa").Value})
                     Assert.Equal(New Date(2026, 12, 1), R.Cells("Pozycje_Termin").Value)
@@ -142,6 +144,7 @@ Public Class Testy
                     Sprawdz(F, 101, New Date(2026, 12, 2), 1)
                     Sprawdz(F, 102, New Date(2026, 12, 20), 1)
                     Sprawdz(F, 103, New Date(2026, 12, 12), -1)
+                    Sprawdz(F, 109, New Date(2026, 12, 1), -1)
                 End Sub)
     End Sub
 
@@ -149,6 +152,8 @@ Public Class Testy
     Public Sub Na_Dzien_Tygodnia_Daje_Nastepny_Wybrany_Dzien_Po_Terminie()
         Uruchom(Sub(F)
                     F.RadioButton_Na_Dzien_Tygodnia.Checked = True
+                    F.ComboBox1.Text = "pią"
+                    Assert.Equal(-1, Wiersz(F, 101).Cells("Pozycje_OK").Value)
                     F.ComboBox1.Text = "piątek"
                     Sprawdz(F, 101, New Date(2026, 12, 4), 1)
                     Sprawdz(F, 103, New Date(2026, 12, 11), 1)
@@ -181,7 +186,7 @@ Public Class Testy
                     Sql("INSERT INTO cdn.BnkZdarzenia SELECT 108, 1, 101, 1, 2, 0, 1, 1, 0, 'FS/108', '', '2026-12-01', '2026-12-01';
                          INSERT INTO cdn.RptZaznaczenia2 VALUES (@GUID, 108)")
                     F.Button_Odswiez.PerformClick()
-                    Assert.Equal({101, 102, 103, 108}, Lista(F))
+                    Assert.Equal({101, 102, 103, 108, 109}, Lista(F))
                     Module_JK_Terminarz.Parameters = "ab'c"
                     F.Button_Odswiez.PerformClick()
                     Assert.Equal({107}, Lista(F))
