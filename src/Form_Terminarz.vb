@@ -11,8 +11,6 @@ Public Class Form_Terminarz
         ' Command() returns the command-line arguments after the program name, as one string.
         Parameters = Command()
 
-        Dim AppRevision As Object = My.Application.Info.Version.Revision
-
         ' Setting Value raises ValueChanged, so Ustaw_Date and Podstaw_Obrazki already run here,
         ' before the grid columns below are built.
         DateTimePicker1.Value = Now
