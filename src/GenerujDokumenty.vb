@@ -19,7 +19,6 @@ Module GenerujDokumenty
         Dim Haslo As String = JK_Kr(Rejestr_Odczytaj("Nakladka_Haslo", False), False, "")
         Dim Serwer As String = Replace(Rejestr_Odczytaj("Serwer_Baza", False), "CDN_", "")
         Application = New CDNBase.ApplicationClass
-        JK_Bibliotekax_4.JK_Rejestry.Rejestr_Odczytaj_Sciezka_Optima()
         System.Environment.CurrentDirectory = JK_Bibliotekax_4.JK_Rejestry.Rejestr_Odczytaj_Sciezka_Optima()
         My.Computer.FileSystem.CurrentDirectory = JK_Bibliotekax_4.JK_Rejestry.Rejestr_Odczytaj_Sciezka_Optima
         Application.LockApp(513, 5000)
